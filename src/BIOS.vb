@@ -1,0 +1,175 @@
+Imports System.Management
+
+''' <summary>
+''' Each method reads one property of the first Win32_BIOS row and returns "Label: value", or
+''' "Label not Available" when the property is null.
+''' </summary>
+Public Class BIOS
+    ''' <summary>
+    ''' The searcher is shared by every method of one instance. Each searcher.Get() call runs
+    ''' the query again, so two calls can see different data.
+    ''' </summary>
+    Private searcher As New ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_BIOS")
+
+
+
+    ''' <summary>
+    ''' The loop returns in both branches, so only the first row is ever read. With no rows the
+    ''' loop ends without a Return, and the caller gets Nothing instead of either label. The
+    ''' same holds for every String method here.
+    ''' </summary>
+    Public Function GetBIOSVer() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("BIOSVersion") IsNot Nothing Then
+                Return "Version: " & quert("BIOSVersion").ToString()
+            Else
+                Return "Version not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetBuildNo() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("BuildNumber") IsNot Nothing Then
+                Return "Build Number: " & quert("BuildNumber").ToString()
+            Else
+                Return "Build Number not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetCodeSet() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("CodeSet") IsNot Nothing Then
+                Return "Code Set: " & quert("CodeSet").ToString()
+            Else
+                Return "Code Set not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetCurrentLang() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("CurrentLanguage") IsNot Nothing Then
+                Return "Current Language: " & quert("CurrentLanguage").ToString()
+            Else
+                Return "Current Language not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function getIdentCode() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("IdentificationCode") IsNot Nothing Then
+                Return "Identification Code: " & quert("IdentificationCode").ToString()
+            Else
+                Return "Identification Code not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetInstallableLangs() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("InstallableLanguages") IsNot Nothing Then
+                Return "Installable Languages: " & quert("InstallableLanguages").ToString()
+            Else
+                Return "Installable Languages not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetInstallDate() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("InstallDate") IsNot Nothing Then
+                Return "Install Date: " & quert("InstallDate").ToString()
+            Else
+                Return "Install Date not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetLangEdition() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("LanguageEdition") IsNot Nothing Then
+                Return "Language Edition: " & quert("LanguageEdition").ToString()
+            Else
+                Return "Language Edition not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetManufacturer() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("Manufacturer") IsNot Nothing Then
+                Return "Manufacturer: " & quert("Manufacturer").ToString()
+            Else
+                Return "Manufacturer not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetOtherTargetOS() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("OtherTargetOS") IsNot Nothing Then
+                Return "Other Target OS: " & quert("OtherTargetOS").ToString()
+            Else
+                Return "Other Target OS not Available"
+            End If
+        Next
+    End Function
+
+
+    ''' <summary>
+    ''' A null PrimaryBIOS counts as primary, so this returns True unless the firmware reports
+    ''' False. With no rows it falls through and returns False.
+    ''' </summary>
+    Public Function IsPrimaryBIOS() As Boolean
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("PrimaryBIOS") IsNot Nothing Then
+                Dim Textual As String = quert("PrimaryBIOS").ToString()
+                ' ToString of a Boolean yields "True" or "False", which Boolean.Parse reads
+                ' back. Any other text would throw FormatException.
+                Dim Logical As Boolean = Boolean.Parse(Textual)
+                Return Logical
+            Else
+                Return True
+            End If
+        Next
+    End Function
+
+
+    Public Function GetReleaseDate() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("ReleaseDate") IsNot Nothing Then
+                Return "Release Date: " & quert("").ToString()
+            Else
+                Return "Release Date not Available"
+            End If
+        Next
+    End Function
+
+
+    ''' <summary>
+    ''' The serial number is passed through exactly as reported, with only the label added. An
+    ''' empty string still counts as available.
+    ''' </summary>
+    Public Function GetSerialNumber() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("SerialNumber") IsNot Nothing Then
+                Return "Serial Number: " & quert("SerialNumber").ToString()
+            Else
+                Return "Serial Number not Available"
+            End If
+        Next
+    End Function
+
+End Class

@@ -1,0 +1,188 @@
+Imports System.Management
+
+''' <summary>
+''' Only the first optical drive the query returns is described. On a machine with several
+''' drives the rest are never read. With no drive, String methods return Nothing and
+''' IsMediaLoaded returns False.
+''' </summary>
+Public Class CDROMDrive
+    ''' <summary>
+    ''' Each Get() call runs the query again. This matters here because MediaLoaded can change
+    ''' between calls when a disc is inserted or ejected.
+    ''' </summary>
+    Private searcher As New ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_CDROMDrive")
+
+    Public Function GetCompressionMethod() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("CompressionMethod") IsNot Nothing Then
+                Return "Compression Method: " & quert("CompressionMethod").ToString()
+            Else
+                Return "Compression Method not Available"
+            End If
+        Next
+    End Function
+
+
+    ''' <summary>
+    ''' The byte unit is written into both label texts. The number itself is shown as reported,
+    ''' without conversion.
+    ''' </summary>
+    Public Function GetDefBlockSize() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("DefaultBlockSize") IsNot Nothing Then
+                Return "Default Block Size (In Bytes): " & quert("DefaultBlockSize").ToString()
+            Else
+                Return "Default Block Size (In Bytes) not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetDeviceID() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("DeviceID") IsNot Nothing Then
+                Return "Device ID: " & quert("DeviceID").ToString()
+            Else
+                Return "Device ID not Available"
+            End If
+        Next
+    End Function
+
+
+    ''' <summary>
+    ''' Drive is read from WMI, not derived from DeviceID. The two are separate properties and
+    ''' may differ in form.
+    ''' </summary>
+    Public Function GetDriveLetter() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("Drive") IsNot Nothing Then
+                Return "Drive Letter: " & quert("Drive").ToString()
+            Else
+                Return "Drive Letter not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetInstallDate() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("InstallDate") IsNot Nothing Then
+                Return "Install Date: " & quert("InstallDate").ToString()
+            Else
+                Return "Install Date not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetManufacturer() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("Manufacturer") IsNot Nothing Then
+                Return "Manufacturer: " & quert("Manufacturer").ToString()
+            Else
+                Return "Manufacturer not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetMaxBlockSize() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("MaxBlockSize") IsNot Nothing Then
+                Return "Max. Block Size (In Bytes): " & quert("MaxBlockSize").ToString()
+            Else
+                Return "Max. Block Size (In Bytes) not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetMaxComponentLength() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("MaximumComponentLength") IsNot Nothing Then
+                Return "Max. Filename Length (In Chars): " & quert("MaximumComponentLength").ToString()
+            Else
+                Return "Max Filename Length (In Chars) not Available"
+            End If
+        Next
+    End Function
+
+
+    ''' <summary>
+    ''' No unit is added to this label. The number is shown exactly as WMI reports it.
+    ''' </summary>
+    Public Function GetMaxMediaSize() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("MaxMediaSize") IsNot Nothing Then
+                Return "Max. Media Size: " & quert("MaxMediaSize").ToString()
+            Else
+                Return "Max. Media Size not Available"
+            End If
+        Next
+    End Function
+
+
+    ''' <summary>
+    ''' A null MediaLoaded gives the same False as an empty drive or no drive at all. So False
+    ''' cannot tell "no disc" apart from "unknown".
+    ''' </summary>
+    Public Function IsMediaLoaded() As Boolean
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("MediaLoaded") IsNot Nothing Then
+                Dim ret As String = quert("MediaLoaded").ToString()
+                ' ToString of a Boolean yields "True" or "False", which Boolean.Parse reads
+                ' back. Any other text would throw FormatException.
+                Return Boolean.Parse(ret)
+            Else
+                Return False
+            End If
+        Next
+    End Function
+
+
+    Public Function GetMediaType() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("MediaType") IsNot Nothing Then
+                Return "Media Type: " & quert("MediaType").ToString()
+            Else
+                Return "Media Type not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetMfrAssignedRevLevel() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("MfrAssignedRevisionLevel") IsNot Nothing Then
+                Return "Revision Level: " & quert("MfrAssignedRevisionLevel").ToString()
+            Else
+                Return "Revision Level not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetMinBlockSize() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("MinBlockSize") IsNot Nothing Then
+                ' Unlike the default and maximum sizes, this label names no unit.
+                Return "Min. Block Size: " & quert("MinBlockSize").ToString()
+            Else
+                Return "Min. Block Size not Available"
+            End If
+        Next
+    End Function
+
+
+    Public Function GetNoOfMediaSupported() As String
+        For Each quert As ManagementObject In searcher.Get()
+            If quert("NumberOfMediaSupported") IsNot Nothing Then
+                Return "Number of Media Supported: " & quert("NumberOfMediaSupported").ToString()
+            Else
+                Return "Number of Media Supported not Available"
+            End If
+        Next
+    End Function
+
+
+End Class
