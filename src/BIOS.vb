@@ -150,7 +150,7 @@ Public Class BIOS
     Public Function GetReleaseDate() As String
         For Each quert As ManagementObject In searcher.Get()
             If quert("ReleaseDate") IsNot Nothing Then
-                Return "Release Date: " & quert("").ToString()
+                Return "Release Date: " & quert("ReleaseDate").ToString()
             Else
                 Return "Release Date not Available"
             End If

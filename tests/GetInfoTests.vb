@@ -13,7 +13,7 @@ Public Class GetInfoTests
         UseRepository("[Win32_BIOS]", "BIOSVersion=DELL - 1072009", "BuildNumber=7", "CodeSet=cp437",
                       "CurrentLanguage=en|US", "IdentificationCode=ID-1", "InstallableLanguages=2",
                       "InstallDate=20240101", "LanguageEdition=EN", "Manufacturer=Dell Inc.",
-                      "OtherTargetOS=none", "SerialNumber=")
+                      "OtherTargetOS=none", "ReleaseDate=20240312", "SerialNumber=")
         Dim bios As New BIOS()
         Assert.Equal("Version: DELL - 1072009", bios.GetBIOSVer())
         Assert.Equal("Build Number: 7", bios.GetBuildNo())
@@ -25,6 +25,7 @@ Public Class GetInfoTests
         Assert.Equal("Language Edition: EN", bios.GetLangEdition())
         Assert.Equal("Manufacturer: Dell Inc.", bios.GetManufacturer())
         Assert.Equal("Other Target OS: none", bios.GetOtherTargetOS())
+        Assert.Equal("Release Date: 20240312", bios.GetReleaseDate())
         Assert.Equal("Serial Number: ", bios.GetSerialNumber())
     End Sub
 
