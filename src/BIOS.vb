@@ -21,7 +21,7 @@ Public Class BIOS
     Public Function GetBIOSVer() As String
         For Each quert As ManagementObject In searcher.Get()
             If quert("BIOSVersion") IsNot Nothing Then
-                Return "Version: " & quert("BIOSVersion").ToString()
+                Return "Version: " & String.Join(", ", CType(quert("BIOSVersion"), String()))
             Else
                 Return "Version not Available"
             End If

@@ -10,12 +10,12 @@ Public Class GetInfoTests
 
     <Fact>
     Public Sub BIOSDetails()
-        UseRepository("[Win32_BIOS]", "BIOSVersion=DELL - 1072009", "BuildNumber=7", "CodeSet=cp437",
+        UseRepository("[Win32_BIOS]", "BIOSVersion[]=DELL - 1072009", "BIOSVersion[]=1.7.0", "BuildNumber=7", "CodeSet=cp437",
                       "CurrentLanguage=en|US", "IdentificationCode=ID-1", "InstallableLanguages=2",
                       "InstallDate=20240101", "LanguageEdition=EN", "Manufacturer=Dell Inc.",
                       "OtherTargetOS=none", "ReleaseDate=20240312", "SerialNumber=")
         Dim bios As New BIOS()
-        Assert.Equal("Version: DELL - 1072009", bios.GetBIOSVer())
+        Assert.Equal("Version: DELL - 1072009, 1.7.0", bios.GetBIOSVer())
         Assert.Equal("Build Number: 7", bios.GetBuildNo())
         Assert.Equal("Code Set: cp437", bios.GetCodeSet())
         Assert.Equal("Current Language: en|US", bios.GetCurrentLang())

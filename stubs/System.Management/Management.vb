@@ -1,7 +1,8 @@
 ''' <summary>
 ''' A plain stand-in for the Windows WMI service, used where WMI does not exist. It answers
 ''' "SELECT * FROM Class" from the text repository file named by WMI_REPOSITORY: a line
-''' "[Class]" starts an instance, a line "Name=Value" sets one of its properties.
+''' "[Class]" starts an instance, a line "Name=Value" sets one of its properties, a line
+''' "Name[]=Value" adds Value to its string array property Name.
 ''' </summary>
 Public Class ManagementObjectSearcher
     Private className As String
@@ -22,7 +23,13 @@ Public Class ManagementObjectSearcher
                 If current IsNot Nothing Then rows.Add(current)
             ElseIf current IsNot Nothing AndAlso line.Contains("=") Then
                 Dim at As Integer = line.IndexOf("=")
-                current.Properties(line.Substring(0, at)) = line.Substring(at + 1)
+                Dim name As String = line.Substring(0, at)
+                If name.EndsWith("[]") Then
+                    name = name.Substring(0, name.Length - 2)
+                    current.Properties(name) = If(TryCast(current(name), String()), New String() {}).Append(line.Substring(at + 1)).ToArray()
+                Else
+                    current.Properties(name) = line.Substring(at + 1)
+                End If
             End If
         Next
         Return rows
