@@ -135,11 +135,9 @@ Public Class BIOS
     Public Function IsPrimaryBIOS() As Boolean
         For Each quert As ManagementObject In searcher.Get()
             If quert("PrimaryBIOS") IsNot Nothing Then
-                Dim Textual As String = quert("PrimaryBIOS").ToString()
                 ' ToString of a Boolean yields "True" or "False", which Boolean.Parse reads
                 ' back. Any other text would throw FormatException.
-                Dim Logical As Boolean = Boolean.Parse(Textual)
-                Return Logical
+                Return Boolean.Parse(quert("PrimaryBIOS").ToString())
             Else
                 Return True
             End If

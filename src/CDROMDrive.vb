@@ -129,10 +129,9 @@ Public Class CDROMDrive
     Public Function IsMediaLoaded() As Boolean
         For Each quert As ManagementObject In searcher.Get()
             If quert("MediaLoaded") IsNot Nothing Then
-                Dim ret As String = quert("MediaLoaded").ToString()
                 ' ToString of a Boolean yields "True" or "False", which Boolean.Parse reads
                 ' back. Any other text would throw FormatException.
-                Return Boolean.Parse(ret)
+                Return Boolean.Parse(quert("MediaLoaded").ToString())
             Else
                 Return False
             End If
