@@ -19,9 +19,9 @@ Public Class BIOS
     ''' same holds for every String method here.
     ''' </summary>
     Public Function GetBIOSVer() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("BIOSVersion") IsNot Nothing Then
-                Return "Version: " & String.Join(", ", CType(quert("BIOSVersion"), String()))
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("BIOSVersion") IsNot Nothing Then
+                Return "Version: " & String.Join(", ", CType(queryObj("BIOSVersion"), String()))
             Else
                 Return "Version not Available"
             End If
@@ -30,9 +30,9 @@ Public Class BIOS
 
 
     Public Function GetBuildNo() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("BuildNumber") IsNot Nothing Then
-                Return "Build Number: " & quert("BuildNumber").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("BuildNumber") IsNot Nothing Then
+                Return "Build Number: " & queryObj("BuildNumber").ToString()
             Else
                 Return "Build Number not Available"
             End If
@@ -41,9 +41,9 @@ Public Class BIOS
 
 
     Public Function GetCodeSet() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("CodeSet") IsNot Nothing Then
-                Return "Code Set: " & quert("CodeSet").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("CodeSet") IsNot Nothing Then
+                Return "Code Set: " & queryObj("CodeSet").ToString()
             Else
                 Return "Code Set not Available"
             End If
@@ -52,9 +52,9 @@ Public Class BIOS
 
 
     Public Function GetCurrentLang() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("CurrentLanguage") IsNot Nothing Then
-                Return "Current Language: " & quert("CurrentLanguage").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("CurrentLanguage") IsNot Nothing Then
+                Return "Current Language: " & queryObj("CurrentLanguage").ToString()
             Else
                 Return "Current Language not Available"
             End If
@@ -63,9 +63,9 @@ Public Class BIOS
 
 
     Public Function getIdentCode() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("IdentificationCode") IsNot Nothing Then
-                Return "Identification Code: " & quert("IdentificationCode").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("IdentificationCode") IsNot Nothing Then
+                Return "Identification Code: " & queryObj("IdentificationCode").ToString()
             Else
                 Return "Identification Code not Available"
             End If
@@ -74,9 +74,9 @@ Public Class BIOS
 
 
     Public Function GetInstallableLangs() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("InstallableLanguages") IsNot Nothing Then
-                Return "Installable Languages: " & quert("InstallableLanguages").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("InstallableLanguages") IsNot Nothing Then
+                Return "Installable Languages: " & queryObj("InstallableLanguages").ToString()
             Else
                 Return "Installable Languages not Available"
             End If
@@ -85,9 +85,9 @@ Public Class BIOS
 
 
     Public Function GetInstallDate() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("InstallDate") IsNot Nothing Then
-                Return "Install Date: " & quert("InstallDate").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("InstallDate") IsNot Nothing Then
+                Return "Install Date: " & queryObj("InstallDate").ToString()
             Else
                 Return "Install Date not Available"
             End If
@@ -96,9 +96,9 @@ Public Class BIOS
 
 
     Public Function GetLangEdition() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("LanguageEdition") IsNot Nothing Then
-                Return "Language Edition: " & quert("LanguageEdition").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("LanguageEdition") IsNot Nothing Then
+                Return "Language Edition: " & queryObj("LanguageEdition").ToString()
             Else
                 Return "Language Edition not Available"
             End If
@@ -107,9 +107,9 @@ Public Class BIOS
 
 
     Public Function GetManufacturer() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("Manufacturer") IsNot Nothing Then
-                Return "Manufacturer: " & quert("Manufacturer").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("Manufacturer") IsNot Nothing Then
+                Return "Manufacturer: " & queryObj("Manufacturer").ToString()
             Else
                 Return "Manufacturer not Available"
             End If
@@ -118,9 +118,9 @@ Public Class BIOS
 
 
     Public Function GetOtherTargetOS() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("OtherTargetOS") IsNot Nothing Then
-                Return "Other Target OS: " & quert("OtherTargetOS").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("OtherTargetOS") IsNot Nothing Then
+                Return "Other Target OS: " & queryObj("OtherTargetOS").ToString()
             Else
                 Return "Other Target OS not Available"
             End If
@@ -133,11 +133,11 @@ Public Class BIOS
     ''' False. With no rows it falls through and returns False.
     ''' </summary>
     Public Function IsPrimaryBIOS() As Boolean
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("PrimaryBIOS") IsNot Nothing Then
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("PrimaryBIOS") IsNot Nothing Then
                 ' ToString of a Boolean yields "True" or "False", which Boolean.Parse reads
                 ' back. Any other text would throw FormatException.
-                Return Boolean.Parse(quert("PrimaryBIOS").ToString())
+                Return Boolean.Parse(queryObj("PrimaryBIOS").ToString())
             Else
                 Return True
             End If
@@ -146,9 +146,9 @@ Public Class BIOS
 
 
     Public Function GetReleaseDate() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("ReleaseDate") IsNot Nothing Then
-                Return "Release Date: " & quert("ReleaseDate").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("ReleaseDate") IsNot Nothing Then
+                Return "Release Date: " & queryObj("ReleaseDate").ToString()
             Else
                 Return "Release Date not Available"
             End If
@@ -161,9 +161,9 @@ Public Class BIOS
     ''' empty string still counts as available.
     ''' </summary>
     Public Function GetSerialNumber() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("SerialNumber") IsNot Nothing Then
-                Return "Serial Number: " & quert("SerialNumber").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("SerialNumber") IsNot Nothing Then
+                Return "Serial Number: " & queryObj("SerialNumber").ToString()
             Else
                 Return "Serial Number not Available"
             End If

@@ -13,9 +13,9 @@ Public Class BootConfig
 
 
     Public Function GetBootDir() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("BootDirectory") IsNot Nothing Then
-                Return "Boot Directory: " & quert("BootDirectory").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("BootDirectory") IsNot Nothing Then
+                Return "Boot Directory: " & queryObj("BootDirectory").ToString()
             Else
                 Return "Boot Directory not Available"
             End If
@@ -24,9 +24,9 @@ Public Class BootConfig
 
 
     Public Function GetConfigPath() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("ConfigurationPath") IsNot Nothing Then
-                Return "Configuration Path: " & quert("ConfigurationPath").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("ConfigurationPath") IsNot Nothing Then
+                Return "Configuration Path: " & queryObj("ConfigurationPath").ToString()
             Else
                 Return "Configuration Path not Available"
             End If
@@ -38,9 +38,9 @@ Public Class BootConfig
     ''' The drive text is shown as reported, with no check of its form.
     ''' </summary>
     Public Function GetLastDrive() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("LastDrive") IsNot Nothing Then
-                Return "Last Drive to be Assigned: " & quert("LastDrive").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("LastDrive") IsNot Nothing Then
+                Return "Last Drive to be Assigned: " & queryObj("LastDrive").ToString()
             Else
                 Return "Last Drive to be Assigned not Available"
             End If
@@ -49,9 +49,9 @@ Public Class BootConfig
 
 
     Public Function GetScratchDir() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("ScratchDirectory") IsNot Nothing Then
-                Return "Scratch Directory: " & quert("ScratchDirectory").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("ScratchDirectory") IsNot Nothing Then
+                Return "Scratch Directory: " & queryObj("ScratchDirectory").ToString()
             Else
                 Return "Scratch Directory not Available"
             End If
@@ -60,9 +60,9 @@ Public Class BootConfig
 
 
     Public Function GetTempDir() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("TempDirectory") IsNot Nothing Then
-                Return "Temp Directory: " & quert("TempDirectory").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("TempDirectory") IsNot Nothing Then
+                Return "Temp Directory: " & queryObj("TempDirectory").ToString()
             Else
                 Return "Temp Directory not Available"
             End If

@@ -13,9 +13,9 @@ Public Class CDROMDrive
     Private searcher As New ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_CDROMDrive")
 
     Public Function GetCompressionMethod() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("CompressionMethod") IsNot Nothing Then
-                Return "Compression Method: " & quert("CompressionMethod").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("CompressionMethod") IsNot Nothing Then
+                Return "Compression Method: " & queryObj("CompressionMethod").ToString()
             Else
                 Return "Compression Method not Available"
             End If
@@ -28,9 +28,9 @@ Public Class CDROMDrive
     ''' without conversion.
     ''' </summary>
     Public Function GetDefBlockSize() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("DefaultBlockSize") IsNot Nothing Then
-                Return "Default Block Size (In Bytes): " & quert("DefaultBlockSize").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("DefaultBlockSize") IsNot Nothing Then
+                Return "Default Block Size (In Bytes): " & queryObj("DefaultBlockSize").ToString()
             Else
                 Return "Default Block Size (In Bytes) not Available"
             End If
@@ -39,9 +39,9 @@ Public Class CDROMDrive
 
 
     Public Function GetDeviceID() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("DeviceID") IsNot Nothing Then
-                Return "Device ID: " & quert("DeviceID").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("DeviceID") IsNot Nothing Then
+                Return "Device ID: " & queryObj("DeviceID").ToString()
             Else
                 Return "Device ID not Available"
             End If
@@ -54,9 +54,9 @@ Public Class CDROMDrive
     ''' may differ in form.
     ''' </summary>
     Public Function GetDriveLetter() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("Drive") IsNot Nothing Then
-                Return "Drive Letter: " & quert("Drive").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("Drive") IsNot Nothing Then
+                Return "Drive Letter: " & queryObj("Drive").ToString()
             Else
                 Return "Drive Letter not Available"
             End If
@@ -65,9 +65,9 @@ Public Class CDROMDrive
 
 
     Public Function GetInstallDate() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("InstallDate") IsNot Nothing Then
-                Return "Install Date: " & quert("InstallDate").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("InstallDate") IsNot Nothing Then
+                Return "Install Date: " & queryObj("InstallDate").ToString()
             Else
                 Return "Install Date not Available"
             End If
@@ -76,9 +76,9 @@ Public Class CDROMDrive
 
 
     Public Function GetManufacturer() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("Manufacturer") IsNot Nothing Then
-                Return "Manufacturer: " & quert("Manufacturer").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("Manufacturer") IsNot Nothing Then
+                Return "Manufacturer: " & queryObj("Manufacturer").ToString()
             Else
                 Return "Manufacturer not Available"
             End If
@@ -87,9 +87,9 @@ Public Class CDROMDrive
 
 
     Public Function GetMaxBlockSize() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("MaxBlockSize") IsNot Nothing Then
-                Return "Max. Block Size (In Bytes): " & quert("MaxBlockSize").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("MaxBlockSize") IsNot Nothing Then
+                Return "Max. Block Size (In Bytes): " & queryObj("MaxBlockSize").ToString()
             Else
                 Return "Max. Block Size (In Bytes) not Available"
             End If
@@ -98,9 +98,9 @@ Public Class CDROMDrive
 
 
     Public Function GetMaxComponentLength() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("MaximumComponentLength") IsNot Nothing Then
-                Return "Max. Filename Length (In Chars): " & quert("MaximumComponentLength").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("MaximumComponentLength") IsNot Nothing Then
+                Return "Max. Filename Length (In Chars): " & queryObj("MaximumComponentLength").ToString()
             Else
                 Return "Max Filename Length (In Chars) not Available"
             End If
@@ -112,9 +112,9 @@ Public Class CDROMDrive
     ''' No unit is added to this label. The number is shown exactly as WMI reports it.
     ''' </summary>
     Public Function GetMaxMediaSize() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("MaxMediaSize") IsNot Nothing Then
-                Return "Max. Media Size: " & quert("MaxMediaSize").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("MaxMediaSize") IsNot Nothing Then
+                Return "Max. Media Size: " & queryObj("MaxMediaSize").ToString()
             Else
                 Return "Max. Media Size not Available"
             End If
@@ -127,11 +127,11 @@ Public Class CDROMDrive
     ''' cannot tell "no disc" apart from "unknown".
     ''' </summary>
     Public Function IsMediaLoaded() As Boolean
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("MediaLoaded") IsNot Nothing Then
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("MediaLoaded") IsNot Nothing Then
                 ' ToString of a Boolean yields "True" or "False", which Boolean.Parse reads
                 ' back. Any other text would throw FormatException.
-                Return Boolean.Parse(quert("MediaLoaded").ToString())
+                Return Boolean.Parse(queryObj("MediaLoaded").ToString())
             Else
                 Return False
             End If
@@ -140,9 +140,9 @@ Public Class CDROMDrive
 
 
     Public Function GetMediaType() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("MediaType") IsNot Nothing Then
-                Return "Media Type: " & quert("MediaType").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("MediaType") IsNot Nothing Then
+                Return "Media Type: " & queryObj("MediaType").ToString()
             Else
                 Return "Media Type not Available"
             End If
@@ -151,9 +151,9 @@ Public Class CDROMDrive
 
 
     Public Function GetMfrAssignedRevLevel() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("MfrAssignedRevisionLevel") IsNot Nothing Then
-                Return "Revision Level: " & quert("MfrAssignedRevisionLevel").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("MfrAssignedRevisionLevel") IsNot Nothing Then
+                Return "Revision Level: " & queryObj("MfrAssignedRevisionLevel").ToString()
             Else
                 Return "Revision Level not Available"
             End If
@@ -162,10 +162,10 @@ Public Class CDROMDrive
 
 
     Public Function GetMinBlockSize() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("MinBlockSize") IsNot Nothing Then
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("MinBlockSize") IsNot Nothing Then
                 ' Unlike the default and maximum sizes, this label names no unit.
-                Return "Min. Block Size: " & quert("MinBlockSize").ToString()
+                Return "Min. Block Size: " & queryObj("MinBlockSize").ToString()
             Else
                 Return "Min. Block Size not Available"
             End If
@@ -174,9 +174,9 @@ Public Class CDROMDrive
 
 
     Public Function GetNoOfMediaSupported() As String
-        For Each quert As ManagementObject In searcher.Get()
-            If quert("NumberOfMediaSupported") IsNot Nothing Then
-                Return "Number of Media Supported: " & quert("NumberOfMediaSupported").ToString()
+        For Each queryObj As ManagementObject In searcher.Get()
+            If queryObj("NumberOfMediaSupported") IsNot Nothing Then
+                Return "Number of Media Supported: " & queryObj("NumberOfMediaSupported").ToString()
             Else
                 Return "Number of Media Supported not Available"
             End If
